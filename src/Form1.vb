@@ -57,7 +57,7 @@ Public Class Form1
         KomaPos = InStr(2, FigureData, "[")
 
         If KomaPos > 0 Then
-            SearchMark = Left(FigureData, KomaPos - 1)
+            SearchMark = Microsoft.VisualBasic.Left(FigureData, KomaPos - 1)
 
             'スクリーン・クリア
             ClearScreen()
@@ -117,7 +117,7 @@ Public Class Form1
 
             ButtonChage(True, True, True, True)
 
-            SearchMark = Left(FigureData, KomaPos - 1)
+            SearchMark = Microsoft.VisualBasic.Left(FigureData, KomaPos - 1)
 
         End If
 
@@ -187,7 +187,7 @@ Public Class Form1
 
         Else
 
-            SearchMark = Left(FigureData, KomaPos - 1)
+            SearchMark = Microsoft.VisualBasic.Left(FigureData, KomaPos - 1)
 
         End If
 
