@@ -118,9 +118,9 @@ NO_INK:
 
         InputData = Module1.MyFolder_Val & ListBox1.SelectedItem
         FigureData = ReadFigureData(InputData)
-        ' For "C:\f\Z-a.txt", i is 5 and the title shows "Z-a.txt"; with no "\", i is 0 and the
-        ' whole path stays.
-        i = InStrRev(InputData, "\")
+        ' For "C:\f\Z-a.txt" on Windows, i is 5 and the title shows "Z-a.txt"; with no
+        ' IO.Path.DirectorySeparatorChar, i is 0 and the whole path stays.
+        i = InStrRev(InputData, IO.Path.DirectorySeparatorChar)
         Form1.Text = " 折線図形 表示窓 [ " & Microsoft.VisualBasic.Right(InputData, Len(InputData) - i) & " ]"
 
         DrawFigure(FigureData)

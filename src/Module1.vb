@@ -26,7 +26,7 @@ Module Module1
 
         Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(FileName)
             MyReader.TextFieldType = FileIO.FieldType.Delimited
-            MyReader.SetDelimiters(CStr(16) & CStr(19))
+            MyReader.SetDelimiters(Chr(16) & Chr(19))
 
             Dim currentRow As String()
 
@@ -183,12 +183,12 @@ Module Module1
         Dim TmpPos As Integer
         LenChar = 0
 
-        ' TmpPos ends at the last "\", or 0 if there is none. "C:\a\b.txt" gives folder "C:\a\"
-        ' and returns "b.txt".
+        ' TmpPos ends at the last IO.Path.DirectorySeparatorChar, or 0 if there is none. On Windows
+        ' "C:\a\b.txt" gives folder "C:\a\" and returns "b.txt".
         Do
             TmpPos = LenChar
             LenChar = LenChar + 1
-            LenChar = InStr(LenChar, FileName, "\", CompareMethod.Binary)
+            LenChar = InStr(LenChar, FileName, IO.Path.DirectorySeparatorChar, CompareMethod.Binary)
         Loop Until LenChar = 0
         FolderName = Left(FileName, TmpPos)
 
