@@ -97,7 +97,8 @@ NO_INK:
 
     End Function
 
-    Private Sub Douible_Click(sender As Object, e As EventArgs) Handles ListBox1.DoubleClick
+    ' Not wired to ListBox1.DoubleClick: ListBox_DoubleClick alone reads the file on a double-click.
+    Private Sub Douible_Click(sender As Object, e As EventArgs)
         Dim InputData As String
 
         Dispose()
@@ -114,10 +115,19 @@ NO_INK:
         Dim InputData As String
         Dim i As Integer
 
+        ' A double-click on the blank part of the list, with no name chosen, reads nothing.
+        If ListBox1.SelectedItem = Nothing Then
+            Exit Sub
+        End If
+
         Dispose()
 
         InputData = Module1.MyFolder_Val & ListBox1.SelectedItem
         FigureData = ReadFigureData(InputData)
+        ' As with OK, duplicates go before counting.
+        FigureData = Module1.CutDuplications(FigureData)
+        KomaSu = GetKomaData(FigureData)
+        KomaNo = KomaSu
         ' For "C:\f\Z-a.txt" on Windows, i is 5 and the title shows "Z-a.txt"; with no
         ' IO.Path.DirectorySeparatorChar, i is 0 and the whole path stays.
         i = InStrRev(InputData, IO.Path.DirectorySeparatorChar)

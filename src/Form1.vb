@@ -17,9 +17,18 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_ReMove(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
+        Dim KomaPos As Integer = 1
+
+        ' As the ＞ button finds it: the current step KomaNo ends before the next "[", or at the end.
+        For i As Integer = 1 To KomaNo
+            KomaPos = InStr(KomaPos + 1, FigureData, "[")
+        Next
+        If KomaPos = 0 Then
+            KomaPos = Len(FigureData) + 1
+        End If
 
         '図形表示
-        DrawLines(FigureData)
+        DrawLines(Microsoft.VisualBasic.Left(FigureData, KomaPos - 1))
 
     End Sub
 

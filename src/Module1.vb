@@ -118,9 +118,9 @@ Module Module1
                 If TopRec = SeekPara Then
                     'delete this part
                     Data = Left(Data, NextFound2 - 1) & Right(Data, Len(Data) - SeekLen)
-                End If
-                ' A reversed copy of the segment counts as a duplicate too.
-                If TopPara = SeekPara Then
+                ElseIf TopPara = SeekPara Then
+                    ' A reversed copy of the segment counts as a duplicate too. (With both points the
+                    ' same, TopPara equals TopRec and the branch above has deleted the record.)
                     'delete this part
                     Data = Left(Data, NextFound2 - 1) & Right(Data, Len(Data) - SeekLen)
                 End If
@@ -304,7 +304,10 @@ Module Module1
         End If
         ' 20 pixels per unit, origin at (405,306), y upwards: the point (1,2) lands at pixel
         ' (425,266).
-        Form1.PictureBox1.CreateGraphics.DrawLine(Psn, (TmpX0 + x1 * 20), (TmpY0 - y1 * 20), (TmpX0 + x2 * 20), (TmpY0 - y2 * 20))
+        Using Gr As Graphics = Form1.PictureBox1.CreateGraphics
+            Gr.DrawLine(Psn, (TmpX0 + x1 * 20), (TmpY0 - y1 * 20), (TmpX0 + x2 * 20), (TmpY0 - y2 * 20))
+        End Using
+        Psn.Dispose()
     End Sub
 
 End Module

@@ -76,11 +76,17 @@ Public Class JobsTests
     Public Sub ReadByDoubleClickInTheList()
         Dim Dialog As Dialog1 = OpenReadDialog()
 
-        Dialog.ListBox1.SelectedItem = "z-b.txt"
+        ' On the list's blank part, with no name chosen, the dialog stays open.
+        DoubleClick(Dialog.ListBox1)
+        Assert.False(Dialog.IsDisposed)
+
+        Dialog.ListBox1.SelectedItem = "Z-a.txt"
         DoubleClick(Dialog.ListBox1)
 
-        Assert.Equal("[red](0,0)(1,1)", FigureData)
-        Assert.Equal(" 折線図形 表示窓 [ z-b.txt ]", Main.Text)
+        Assert.Equal("[blue](3,4)(1,2)[green](5,6)(7,8)", FigureData)
+        Assert.Equal(2, KomaSu)
+        Assert.Equal(2, KomaNo)
+        Assert.Equal(" 折線図形 表示窓 [ Z-a.txt ]", Main.Text)
     End Sub
 
     <Fact>
