@@ -16,7 +16,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Form1_ReMove(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
+    Private Sub Form1_LocationChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
         Dim KomaPos As Integer = 1
 
         ' As the ＞ button finds it: the current step KomaNo ends before the next "[", or at the end.
@@ -290,7 +290,7 @@ Public Class Form1
 
 #Region "DBLクリック ToForm2転送"
 
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.DoubleClick
+    Private Sub PictureBox1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.DoubleClick
 
         '図形データを描き込まれているときのみ
         If FigureData = "" Then
