@@ -23,7 +23,7 @@ Public Class Dialog1
             ' This test is case-sensitive, so ".TXT" is skipped, while the prefix test takes both
             ' "Z-" and "z-".
             If Microsoft.VisualBasic.Right(WrkText, 4) = ".txt" Then
-                WrkText2 = Module1.Devide_FileName(WrkText, Module1.MyFolder_Val)
+                WrkText2 = Module1.Divide_FileName(WrkText, Module1.MyFolder_Val)
 
                 If Microsoft.VisualBasic.Left(WrkText2, 2) = "Z-" Or Microsoft.VisualBasic.Left(WrkText2, 2) = "z-" Then
 
@@ -98,7 +98,7 @@ NO_INK:
     End Function
 
     ' Not wired to ListBox1.DoubleClick: ListBox_DoubleClick alone reads the file on a double-click.
-    Private Sub Douible_Click(sender As Object, e As EventArgs)
+    Private Sub Double_Click(sender As Object, e As EventArgs)
         Dim InputData As String
 
         Dispose()

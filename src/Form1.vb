@@ -12,7 +12,7 @@ Public Class Form1
         'Form1の図形表示スクリーン色設定
         PictureBox1.BackColor = Color.WhiteSmoke
 
-        ButtonChage(False, False, False, False)
+        ButtonChange(False, False, False, False)
 
     End Sub
 
@@ -42,7 +42,7 @@ Public Class Form1
         Dialog1.Show()
 
         '「ボタンちぇんじ」＝「Top||Ushiro[>]」「Mae||Last[<]」
-        ButtonChage(True, True, False, False)
+        ButtonChange(True, True, False, False)
 
     End Sub
 
@@ -59,7 +59,7 @@ Public Class Form1
             Exit Sub
         End If
 
-        ButtonChage(False, False, True, True)
+        ButtonChange(False, False, True, True)
         KomaNo = 1
 
         ' トップの「[」チェック
@@ -119,12 +119,12 @@ Public Class Form1
         ' No further "[" means the current step is the last one, so the whole data is drawn.
         If KomaPos = 0 Then
 
-            ButtonChage(False, False, True, True)
+            ButtonChange(False, False, True, True)
             SearchMark = FigureData
 
         Else
 
-            ButtonChage(True, True, True, True)
+            ButtonChange(True, True, True, True)
 
             SearchMark = Microsoft.VisualBasic.Left(FigureData, KomaPos - 1)
 
@@ -132,7 +132,7 @@ Public Class Form1
 
         ' On step 1, Top and back are dimmed, replacing the choice made above.
         If KomaNo = 1 Then
-            ButtonChage(False, False, True, True)
+            ButtonChange(False, False, True, True)
         End If
 
         'スクリーン・クリア
@@ -174,11 +174,11 @@ Public Class Form1
         ' On the last step, forward and Last are dimmed.
         If KomaNo < KomaSu Then
 
-            ButtonChage(True, True, True, True)
+            ButtonChange(True, True, True, True)
 
         Else
 
-            ButtonChage(True, True, False, False)
+            ButtonChange(True, True, False, False)
 
         End If
 
@@ -213,7 +213,7 @@ Public Class Form1
         ' Last always draws the whole data as step KomaSu.
         If KomaNo <> KomaSu Then
 
-            ButtonChage(True, True, False, False)
+            ButtonChange(True, True, False, False)
 
             KomaNo = KomaSu
 
@@ -232,7 +232,7 @@ Public Class Form1
 #Region "「ボタンちぇんじ」"
 
     '「ちぇんじ」＝「Top||Ushiro[<>]」「Mae||Last[<<>>]」
-    Public Sub ButtonChage(ByVal Top As Boolean, ByVal Mae As Boolean, ByVal Ushiro As Boolean, ByVal Last As Boolean)
+    Public Sub ButtonChange(ByVal Top As Boolean, ByVal Mae As Boolean, ByVal Ushiro As Boolean, ByVal Last As Boolean)
 
         ' A dimmed button only gets a transparent text colour and can still be clicked, so each
         ' handler checks KomaNo itself.

@@ -176,7 +176,7 @@ Module Module1
         Return OutColor
     End Function
 
-    Public Function Devide_FileName(ByVal FileName As String, _
+    Public Function Divide_FileName(ByVal FileName As String, _
                                 ByRef FolderName As String) As String
         'get folder name
         Dim LenChar As Integer
@@ -192,7 +192,7 @@ Module Module1
         Loop Until LenChar = 0
         FolderName = Left(FileName, TmpPos)
 
-        Devide_FileName = Right(FileName, Len(FileName) - TmpPos)
+        Divide_FileName = Right(FileName, Len(FileName) - TmpPos)
 
     End Function
 
@@ -253,12 +253,12 @@ Module Module1
 
             Dim TarZahyo As String
             TarZahyo = Mid(Data, LowByte + 1, TopByte - LowByte - 1)
-            PicupCoodinate(Mid(Data, LowByte + 1, TopByte - LowByte - 1), StartX, StartY)
+            PickupCoordinate(Mid(Data, LowByte + 1, TopByte - LowByte - 1), StartX, StartY)
 
             'move eploration point to next
             LowByte = InStr(TopByte + 1, Data, "(")
             TopByte = InStr(LowByte, Data, ")")
-            PicupCoodinate(Mid(Data, LowByte + 1, TopByte - LowByte - 1), EndX, EndY)
+            PickupCoordinate(Mid(Data, LowByte + 1, TopByte - LowByte - 1), EndX, EndY)
 
             ' The next record starts right after this ")".
             Data = Right(Data, Len(Data) - TopByte)
@@ -268,7 +268,7 @@ Module Module1
 
     End Sub
 
-    Public Sub PicupCoodinate(ByVal Zahyo As String, ByRef x As Single, ByRef y As Single)
+    Public Sub PickupCoordinate(ByVal Zahyo As String, ByRef x As Single, ByRef y As Single)
         Dim Index As Integer
 
         Index = InStr(Zahyo, ",")

@@ -42,13 +42,13 @@ Public Class RulesTests
     End Sub
 
     <Fact>
-    Public Sub Devide_FileNameSplitsAtTheLastSeparator()
+    Public Sub Divide_FileNameSplitsAtTheLastSeparator()
         Dim Sep As String = Path.DirectorySeparatorChar
         Dim FolderName As String = ""
 
-        Assert.Equal("Z-a.txt", Devide_FileName("top" & Sep & "sub" & Sep & "Z-a.txt", FolderName))
+        Assert.Equal("Z-a.txt", Divide_FileName("top" & Sep & "sub" & Sep & "Z-a.txt", FolderName))
         Assert.Equal("top" & Sep & "sub" & Sep, FolderName)
-        Assert.Equal("Z-a.txt", Devide_FileName("Z-a.txt", FolderName))
+        Assert.Equal("Z-a.txt", Divide_FileName("Z-a.txt", FolderName))
         Assert.Equal("", FolderName)
     End Sub
 
