@@ -8,22 +8,18 @@ Public Class Dialog1
         Me.Left = Module1.DlogReadLeft
         Me.Top = Module1.DlogReadTop
 
-        Dim WrkText As String
         Dim WrkText2 As String
 
-        WrkText = ""
         ListBox1.Items.Clear()
 
         Me.Text = " [読込]　ファイルの中から 表示する図形を選んでください"
 
         For Each FileName1 As String In My.Computer.FileSystem.GetFiles(Module1.MyFolder_Val)
 
-            WrkText = FileName1
-
             ' This test is case-sensitive, so ".TXT" is skipped, while the prefix test takes both
             ' "Z-" and "z-".
-            If Microsoft.VisualBasic.Right(WrkText, 4) = ".txt" Then
-                WrkText2 = Module1.Divide_FileName(WrkText, Module1.MyFolder_Val)
+            If Microsoft.VisualBasic.Right(FileName1, 4) = ".txt" Then
+                WrkText2 = Module1.Divide_FileName(FileName1, Module1.MyFolder_Val)
 
                 If Microsoft.VisualBasic.Left(WrkText2, 2) = "Z-" Or Microsoft.VisualBasic.Left(WrkText2, 2) = "z-" Then
 
@@ -75,13 +71,11 @@ NO_INK:
         ' コマ数を取得する
         '----------------------------------------------------------
         Dim MaxNo As Integer
-        Dim i, SL2 As Integer
+        Dim i As Integer
 
         MaxNo = 0
 
-        SL2 = 1
-
-        i = InStr(SL2, Data, "[")
+        i = InStr(Data, "[")
 
         Do Until i = 0
 

@@ -48,9 +48,7 @@ Module Module1
             End While
         End Using
 
-        Dim TmpResult As String
-        TmpResult = EraseSpace(CurrentRec)
-        Return TmpResult
+        Return EraseSpace(CurrentRec)
     End Function
 
     Public Function CutDuplications(ByVal Data As String) As String
@@ -251,8 +249,6 @@ Module Module1
             LowByte = InStr(TopByte, Data, "(")
             TopByte = InStr(LowByte, Data, ")")
 
-            Dim TarZahyo As String
-            TarZahyo = Mid(Data, LowByte + 1, TopByte - LowByte - 1)
             PickupCoordinate(Mid(Data, LowByte + 1, TopByte - LowByte - 1), StartX, StartY)
 
             'move eploration point to next
