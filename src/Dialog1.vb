@@ -38,7 +38,7 @@ Public Class Dialog1
         ' With nothing chosen, only the message shows and no file is read.
         If ListBox1.SelectedItem = Nothing Then
             MsgBox(" [ 図形ファイル名 ] を選んで、[ OK ] ボタンを押してください" & vbCrLf & vbCrLf &
-                   " [Tab]Key と 上下の矢印キー　を使います。", 0, " 読込み")
+                   " [Tab]Key と 上下の矢印キー　を使います。", MsgBoxStyle.OKOnly, " 読込み")
             GoTo NO_INK
         End If
 
